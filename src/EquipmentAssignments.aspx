@@ -8,6 +8,8 @@
     <link href="../css/NSStyle.css" rel="stylesheet" type="text/css" />
     <link href="../css/EMRStyle.css" rel="stylesheet" type="text/css" />
     <link href="../jqueryui/css/cupertino/jquery-ui-1.10.0.custom.css" rel="stylesheet" type="text/css" />
+    <script src="../jqueryui/js/jquery.min.js" type="text/javascript"></script>
+    <script src="../jqueryui/js/jquery-ui.min.js" type="text/javascript"></script>
     <link href="../CSS/jquery.datetimepicker.css" rel="stylesheet" type="text/css" />
     <script type="text/javascript" src="../jqueryui/js/jquery.dataTables.js"></script>
     <script src="../jqueryui/js/jquery-DT-pagination.js" type="text/javascript"></script>

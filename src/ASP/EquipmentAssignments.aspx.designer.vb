@@ -8,6 +8,7 @@ Namespace ASP
     <System.Runtime.CompilerServices.CompilerGlobalScope()>
     Public Class theatre_equipmentassignments_aspx
         Inherits Global.Theatre_EquipmentAssignments
+        Implements System.Web.SessionState.IRequiresSessionState
 
         Private Shared __initialized As Boolean
         Private Shared __stringResource As Object
@@ -484,8 +485,8 @@ Namespace ASP
             UpdatePanel1 = panel
             panel.ContentTemplate = New CompiledTemplateBuilder(New BuildTemplateMethod(AddressOf __BuildControl__control11))
             panel.ID = "UpdatePanel1"
-            CType(panel, IAttributeAccessor).SetAttribute("AssociatedUpdatePanelID", "UpdParameter")
-            CType(panel, IAttributeAccessor).SetAttribute("style", "width:100%;height:100%;box-sizing: border-box;")
+            TryCast(CObj(panel), IAttributeAccessor)?.SetAttribute("AssociatedUpdatePanelID", "UpdParameter")
+            TryCast(CObj(panel), IAttributeAccessor)?.SetAttribute("style", "width:100%;height:100%;box-sizing: border-box;")
             Return panel
         End Function
 
