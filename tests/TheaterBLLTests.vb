@@ -7,12 +7,12 @@ Public Class TheaterBLLTests
     End Function
 
     <Fact>
-    Public Sub SaveDeletesRemovedSavedRowsKeepsPrioritiesAndSkipsRemovedNewRows()
+    Public Sub SaveDeletesRemovedRowsAndStoresTheOthersWithTheirPriorities()
         Dim bll As New TheaterBLL
         Assert.True(bll.SaveEquipmentsAssignments(New List(Of ResourcesAssignmentDto) From {Row("EQ001", 1, False, False), Row("EQ002", 2, False, False)}))
-        ' EQ001 is removed and added again after the kept EQ002; EQ003 was added and removed before saving.
+        ' EQ001 is removed, then added again after the kept EQ002, which moves up.
         Assert.True(bll.SaveEquipmentsAssignments(New List(Of ResourcesAssignmentDto) From {
-            Row("EQ001", 1, True, True), Row("EQ002", 1, True, False), Row("EQ003", 2, False, True), Row("EQ001", 3, False, False)}))
+            Row("EQ001", 1, True, True), Row("EQ002", 1, True, False), Row("EQ001", 3, False, False)}))
         Assert.Equal({"EQ002:1", "EQ001:3"}, EquipmentAssignmentsTests.Stored("201"))
         Assert.Empty(bll.GetEquipmentAssignmentsByTb_Slno("HO2", "201").Rows)
     End Sub

@@ -57,17 +57,15 @@ Namespace Cylaza.Sysatro.CAS.Core
         End Function
 
         ''' <summary>
-        ''' Stores a booking's list in one transaction: a saved row that was removed is deleted, any other
-        ''' row is stored with its priority (inserted when new). False when storing fails.
+        ''' Stores a booking's list in one transaction: a removed row is deleted, any other row is stored
+        ''' with its priority (inserted when new). False when storing fails.
         ''' </summary>
         Public Function SaveEquipmentsAssignments(assignments As List(Of ResourcesAssignmentDto)) As Boolean
             Try
                 Using connection As New MySqlConnection(ConnectionString)
                     connection.Open()
                     Using transaction As MySqlTransaction = connection.BeginTransaction()
-                        ' Removals go first, so that an equipment removed and added again is stored.
-                        For Each row In assignments.OrderBy(Function(assignment) Not assignment.Removed)
-                            If row.Removed And Not row.Saved Then Continue For
+                        For Each row In assignments
                             Dim sql As String = If(row.Removed,
                                 "DELETE FROM RESOURCE_ASSIGNMENT WHERE TB_SLNO = @tbSlno AND RESOURCE_TYPE = @type AND RESOURCE_CODE = @code",
                                 "INSERT INTO RESOURCE_ASSIGNMENT (TB_SLNO, RESOURCE_TYPE, RESOURCE_CODE, PRIORITY, HO_CODE, USER_CODE) " &
