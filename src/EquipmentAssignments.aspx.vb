@@ -13,7 +13,7 @@ Partial Class Theatre_EquipmentAssignments
     Private Sub FillTemplateDdl()
         Try
             Dim dtTemplates As DataTable = (New TheaterBLL).GetEquipmentTemplateMaster()
-            If Not IsNothing(dtTemplates) And dtTemplates.Rows.Count > 0 Then
+            If Not IsNothing(dtTemplates) AndAlso dtTemplates.Rows.Count > 0 Then
                 ddlTemplate.DataSource = dtTemplates
                 ddlTemplate.DataValueField = "ETN_SLNO"
                 ddlTemplate.DataTextField = "ETC_DESC"
@@ -30,7 +30,7 @@ Partial Class Theatre_EquipmentAssignments
     End Sub
     ''' <summary>
     ''' Binding an empty table still builds the repeater's first item, which holds the add inputs.
-    ''' This must run before BindRepeaters, which rebinds only when saved rows exist.
+    ''' This must run before BindRepeaters, which rebinds only when the store returns a table.
     ''' </summary>
     Private Sub FillRepeater()
         Try
@@ -54,9 +54,10 @@ Partial Class Theatre_EquipmentAssignments
             ' The surgery serial comes from the Tbslno query value and the hospital code comes
             ' from the session.
             Dim dt As DataTable = New TheaterBLL().GetEquipmentAssignmentsByTb_Slno(Session("HoCode"), Request("Tbslno")) 'Pass Surgery slno
-            If Not IsNothing(dt) AndAlso dt.Rows.Count > 0 Then
+            If Not IsNothing(dt) Then
                 rptEquipments.DataSource = dt
                 rptEquipments.DataBind()
+                hdnEquipmentID.Value = 0
             End If
             For Each dr As DataRow In dt.Rows
                 ' Each code is appended with a leading comma. Starting from "0", the codes A and B
@@ -185,7 +186,7 @@ Partial Class Theatre_EquipmentAssignments
                                 ' Dropping unsaved priority 2 from 1, 2, 3 leaves 1, 3.
                                 dr("Priority") = CType(.Items(i).FindControl("hdnPriority"), HiddenField).Value
                                 If hdnEquipmentID.Value.IndexOf(dr("EQ_CODE")) > -1 Then
-                                    hdnEquipmentID.Value = (hdnEquipmentID.Value.Replace("," + e.CommandArgument, ""))
+                                    hdnEquipmentID.Value = String.Join(",", hdnEquipmentID.Value.Split(","c).Where(Function(code) code <> e.CommandArgument))
                                 End If
 
                                 If e.CommandArgument = CType(.Items(i).FindControl("hdnEquipmentCode"), HtmlInputHidden).Value Then
@@ -199,7 +200,7 @@ Partial Class Theatre_EquipmentAssignments
                                 dtGrid.Rows.Add(dr)
                             End If
                             If hdnEquipmentID.Value.IndexOf(e.CommandArgument) > -1 Then
-                                hdnEquipmentID.Value = (hdnEquipmentID.Value.Replace("," + e.CommandArgument, ""))
+                                hdnEquipmentID.Value = String.Join(",", hdnEquipmentID.Value.Split(","c).Where(Function(code) code <> e.CommandArgument))
                             End If
                         Next
                     End With
@@ -269,6 +270,7 @@ Partial Class Theatre_EquipmentAssignments
         Catch ex As Exception
             Dim objGenFun = New GenFunction
             objGenFun.AddToLogFile("Method : " & GetCurrentMethod.Name & " , Exception: " & ex.Message & " Exception Path : " + System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
+            _genFun.RunScript(Me, "ShowError('Error','There is an Error')", False)
         End Try
 
 
@@ -283,6 +285,7 @@ Partial Class Theatre_EquipmentAssignments
             If Not IsNothing(dt) AndAlso dt.Rows.Count > 0 Then
                 rptEquipments.DataSource = dt
                 rptEquipments.DataBind()
+                hdnEquipmentID.Value = 0
                 For Each dr As DataRow In dt.Rows
                     hdnEquipmentID.Value = hdnEquipmentID.Value + "," + dr("EQ_CODE")
                 Next
