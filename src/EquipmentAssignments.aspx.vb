@@ -24,8 +24,7 @@ Partial Class Theatre_EquipmentAssignments
             ddlTemplate.Items.Insert(0, New WebControls.ListItem("--Select Template--", "0"))
 
         Catch ex As Exception
-            Dim objGenFun = New GenFunction
-            objGenFun.AddToLogFile("Method : " & GetCurrentMethod.Name & " , Exception: " & ex.Message & " Exception Path : " + System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
+            _genFun.AddToLogFile("Method : " & GetCurrentMethod.Name & " , Exception: " & ex.Message & " Exception Path : " + System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
     End Sub
     ''' <summary>
@@ -44,8 +43,7 @@ Partial Class Theatre_EquipmentAssignments
             rptEquipments.DataBind()
 
         Catch ex As Exception
-            Dim objGenFun = New GenFunction
-            objGenFun.AddToLogFile("Method : " & GetCurrentMethod.Name & " , Exception: " & ex.Message & " Exception Path : " + System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
+            _genFun.AddToLogFile("Method : " & GetCurrentMethod.Name & " , Exception: " & ex.Message & " Exception Path : " + System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
     End Sub
     Private Sub BindRepeaters()
@@ -66,8 +64,7 @@ Partial Class Theatre_EquipmentAssignments
             Next
 
         Catch ex As Exception
-            Dim objGenFun = New GenFunction
-            objGenFun.AddToLogFile("Method : " & GetCurrentMethod.Name & " , Exception: " & ex.Message & " Exception Path : " + System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
+            _genFun.AddToLogFile("Method : " & GetCurrentMethod.Name & " , Exception: " & ex.Message & " Exception Path : " + System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
 
 
@@ -97,8 +94,6 @@ Partial Class Theatre_EquipmentAssignments
         Dim dtGrid As New DataTable
         Dim dr As DataRow
         Dim removedEquipCode As String
-        Dim priority As Integer = 0
-        Dim EquipCode As String = ""
 
         Try
             dtGrid.Columns.Add("EQ_CODE")
@@ -196,7 +191,6 @@ Partial Class Theatre_EquipmentAssignments
                                 End If
 
                                 dr("Saved") = CType(.Items(i).FindControl("hidSaved"), HtmlInputHidden).Value
-                                EquipCode = dr("EQ_CODE")
                                 dtGrid.Rows.Add(dr)
                             End If
                             If hdnEquipmentID.Value.IndexOf(e.CommandArgument) > -1 Then
@@ -213,8 +207,7 @@ Partial Class Theatre_EquipmentAssignments
 
 
         Catch ex As Exception
-            Dim objGenFun = New GenFunction
-            objGenFun.AddToLogFile("Method : " & GetCurrentMethod.Name & " , Exception: " & ex.Message & " Exception Path : " + System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
+            _genFun.AddToLogFile("Method : " & GetCurrentMethod.Name & " , Exception: " & ex.Message & " Exception Path : " + System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
 
     End Sub
@@ -230,7 +223,6 @@ Partial Class Theatre_EquipmentAssignments
     End Sub
     Protected Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
 
-        Dim EquiAssignBo As New TheaterBLL
         Dim dtModify As New List(Of ResourcesAssignmentDto)
         Try
 
@@ -252,8 +244,7 @@ Partial Class Theatre_EquipmentAssignments
                     Next
                 End With
 
-                Dim status As Object = New Object()
-                status = New TheaterBLL().SaveEquipmentsAssignments(dtModify)
+                Dim status As Object = New TheaterBLL().SaveEquipmentsAssignments(dtModify)
                 ' Only a Boolean result shows a message; any other result leaves the page silent.
                 If TypeOf status Is Boolean Then
                     If CBool(status) Then
@@ -268,8 +259,7 @@ Partial Class Theatre_EquipmentAssignments
                 _genFun.RunScript(Me, "ShowError('Warning','Please Select an Equipment')", False)
             End If
         Catch ex As Exception
-            Dim objGenFun = New GenFunction
-            objGenFun.AddToLogFile("Method : " & GetCurrentMethod.Name & " , Exception: " & ex.Message & " Exception Path : " + System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
+            _genFun.AddToLogFile("Method : " & GetCurrentMethod.Name & " , Exception: " & ex.Message & " Exception Path : " + System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
             _genFun.RunScript(Me, "ShowError('Error','There is an Error')", False)
         End Try
 
@@ -292,8 +282,7 @@ Partial Class Theatre_EquipmentAssignments
             End If
             _genFun.RunScript(Me, "$('#ddlTemplate').focus();", False)
         Catch ex As Exception
-            Dim objGenFun = New GenFunction
-            objGenFun.AddToLogFile("Method : " & GetCurrentMethod.Name & " , Exception: " & ex.Message & " Exception Path : " + System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
+            _genFun.AddToLogFile("Method : " & GetCurrentMethod.Name & " , Exception: " & ex.Message & " Exception Path : " + System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
     End Sub
 End Class
