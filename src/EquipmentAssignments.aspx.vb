@@ -93,7 +93,7 @@ Partial Class Theatre_EquipmentAssignments
         _genFun.RunScript(Me, "DrawPicker();", False)
         Dim dtGrid As New DataTable
         Dim dr As DataRow
-        Dim removedEquipCode As String
+        Dim rowEquipCode As String
 
         Try
             dtGrid.Columns.Add("EQ_CODE")
@@ -168,11 +168,11 @@ Partial Class Theatre_EquipmentAssignments
                     With rptEquipments
                         dtGrid.Clear()
                         For i As Integer = 0 To rptEquipments.Items.Count - 1
-                            removedEquipCode = CType(.Items(i).FindControl("hdnEquipmentCode"), HtmlInputHidden).Value
+                            rowEquipCode = CType(.Items(i).FindControl("hdnEquipmentCode"), HtmlInputHidden).Value
                             ' A row is dropped only when it is the target and unsaved; a saved
                             ' target is kept and flagged as removed so the save can send the
                             ' removal.
-                            If e.CommandArgument <> removedEquipCode Or CType(.Items(i).FindControl("hidSaved"), HtmlInputHidden).Value = 1 Then
+                            If e.CommandArgument <> rowEquipCode Or CType(.Items(i).FindControl("hidSaved"), HtmlInputHidden).Value = 1 Then
                                 dr = dtGrid.NewRow()
                                 dr("EQ_NAME") = CType(.Items(i).FindControl("lblEquipmentName"), Label).Text
                                 dr("EQ_TYPE") = CType(.Items(i).FindControl("lblEqType"), Label).Text
@@ -223,28 +223,28 @@ Partial Class Theatre_EquipmentAssignments
     End Sub
     Protected Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
 
-        Dim dtModify As New List(Of ResourcesAssignmentDto)
+        Dim assignments As New List(Of ResourcesAssignmentDto)
         Try
 
             ' The count includes hidden removed rows, so a list with only removals still saves.
             If rptEquipments.Items.Count > 0 Then
                 With rptEquipments
                     For i As Integer = 0 To rptEquipments.Items.Count - 1
-                        Dim temp As New ResourcesAssignmentDto
-                        temp.TheatBookSlNo = Request("Tbslno")
-                        temp.ResourceType = "EQ"
-                        temp.EquipmentCode = CType(.Items(i).FindControl("hdnEquipmentCode"), HtmlInputHidden).Value
-                        temp.PriorityOrder = CType(.Items(i).FindControl("hdnPriority"), HiddenField).Value
-                        temp.UserCode = Session("UserCode")
-                        temp.HoCode = Session("HoCode")
+                        Dim assignment As New ResourcesAssignmentDto
+                        assignment.TheatBookSlNo = Request("Tbslno")
+                        assignment.ResourceType = "EQ"
+                        assignment.EquipmentCode = CType(.Items(i).FindControl("hdnEquipmentCode"), HtmlInputHidden).Value
+                        assignment.PriorityOrder = CType(.Items(i).FindControl("hdnPriority"), HiddenField).Value
+                        assignment.UserCode = Session("UserCode")
+                        assignment.HoCode = Session("HoCode")
                         ' Any hidden value other than 0 counts as true.
-                        temp.Saved = IIf(CType(.Items(i).FindControl("hidSaved"), HtmlInputHidden).Value = 0, False, True)
-                        temp.Removed = IIf(CType(.Items(i).FindControl("hidRemoved"), HtmlInputHidden).Value = 0, False, True)
-                        dtModify.Add(temp)
+                        assignment.Saved = IIf(CType(.Items(i).FindControl("hidSaved"), HtmlInputHidden).Value = 0, False, True)
+                        assignment.Removed = IIf(CType(.Items(i).FindControl("hidRemoved"), HtmlInputHidden).Value = 0, False, True)
+                        assignments.Add(assignment)
                     Next
                 End With
 
-                Dim status As Object = New TheaterBLL().SaveEquipmentsAssignments(dtModify)
+                Dim status As Object = New TheaterBLL().SaveEquipmentsAssignments(assignments)
                 ' Only a Boolean result shows a message; any other result leaves the page silent.
                 If TypeOf status Is Boolean Then
                     If CBool(status) Then
