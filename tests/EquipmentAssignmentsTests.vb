@@ -1,6 +1,6 @@
 ''' <summary>
-''' The page's jobs, posted to the served page as a browser posts them. Bookings 1 to 3 come with the
-''' data file (2 is completed); each test that saves has a booking of its own.
+''' A user's actions on the page, posted to the served page as a browser posts them. Bookings 1 to 3 come
+''' with the data file (2 is completed); each test that saves has a booking of its own.
 ''' </summary>
 Public Class EquipmentAssignmentsTests
 
